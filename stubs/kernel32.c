@@ -6,8 +6,9 @@ int GetPrivateProfileStringA(const char *section, const char *key, const char *d
 {
     GKeyFile *kf = g_key_file_new();
     gchar *value = g_key_file_load_from_file(kf, file, 0, NULL) ? g_key_file_get_value(kf, section, key, NULL) : NULL;
-    int n = MIN(strlen(value ? value : def), size - 1);
-    memcpy(buf, value ? value : def, n);
+    const char *found = value ? value : def;
+    int n = MIN((int) strlen(found), size - 1);
+    memcpy(buf, found, n);
     buf[n] = 0;
     g_free(value);
     g_key_file_free(kf);
